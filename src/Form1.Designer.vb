@@ -33,6 +33,7 @@ Partial Class Form1
         Me.次のページToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.前のページToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.終了ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.更新ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ContextMenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -49,9 +50,9 @@ Partial Class Form1
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.次のページToolStripMenuItem, Me.前のページToolStripMenuItem, Me.フォルダ指定ToolStripMenuItem, Me.設定ToolStripMenuItem, Me.終了ToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.次のページToolStripMenuItem, Me.前のページToolStripMenuItem, Me.更新ToolStripMenuItem, Me.フォルダ指定ToolStripMenuItem, Me.設定ToolStripMenuItem, Me.終了ToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
-        Me.ContextMenuStrip1.Size = New System.Drawing.Size(153, 136)
+        Me.ContextMenuStrip1.Size = New System.Drawing.Size(153, 158)
         '
         '設定ToolStripMenuItem
         '
@@ -83,6 +84,12 @@ Partial Class Form1
         Me.終了ToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
         Me.終了ToolStripMenuItem.Text = "終了"
         '
+        '更新ToolStripMenuItem
+        '
+        Me.更新ToolStripMenuItem.Name = "更新ToolStripMenuItem"
+        Me.更新ToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
+        Me.更新ToolStripMenuItem.Text = "更新"
+        '
         'Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -105,5 +112,6 @@ Partial Class Form1
     Friend WithEvents 次のページToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 前のページToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 終了ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 更新ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

@@ -53,7 +53,7 @@ Public Class Form1
         FileSearch()
     End Sub
 
-    Private Sub 更新ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) '写真の更新
+    Private Sub 更新ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 更新ToolStripMenuItem.Click '写真の更新
         Form2.PhotoNumber = 0
         Array.Clear(Photofile, 0, Photofile.Length)
         FileSearch()

@@ -120,6 +120,15 @@ Public Class Form2
     End Sub
 
     'お手玉関連
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+
+        If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
+            mousePoint2 = System.Windows.Forms.Cursor.Position
+            Timer1.Enabled = False
+            Timer2.Enabled = True
+        End If
+    End Sub
+
     Private Sub Form2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, Picture.MouseUp
 
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
