@@ -17,16 +17,16 @@ Friend Module Host
         Directory.CreateDirectory(Work)
         Environment.CurrentDirectory = Work
         Dim ui As New Threading.Thread(Sub()
-                                           Try
-                                               body()
-                                           Catch ex As Exception
-                                               failure = ex
-                                           Finally
-                                               For Each open In Application.OpenForms.Cast(Of Form)().ToList()
-                                                   open.Dispose()
-                                               Next
-                                           End Try
-                                       End Sub)
+            Try
+                body()
+            Catch ex As Exception
+                failure = ex
+            Finally
+                For Each open In Application.OpenForms.Cast(Of Form)().ToList()
+                    open.Dispose()
+                Next
+            End Try
+        End Sub)
         ui.SetApartmentState(Threading.ApartmentState.STA)
         ui.Start()
         Dim finished = ui.Join(60000)
@@ -72,30 +72,30 @@ Friend Module Host
     Friend Sub WhenShown(Of T As Form)(act As Action(Of T))
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
-                                   If dialog IsNot Nothing Then
-                                       timer.Dispose()
-                                       act(dialog)
-                                   End If
-                               End Sub
+            Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+            If dialog IsNot Nothing Then
+                timer.Dispose()
+                act(dialog)
+            End If
+        End Sub
         timer.Start()
     End Sub
 
     'In フォルダ指定's dialog, opens the folder from "Personal" down, then presses OK, or presses Cancel.
     Friend Sub ChooseFolder(folder As String, ok As Boolean)
         WhenShown(Of Form)(Sub(dialog)
-                               If ok Then
-                                   Dim tree = dialog.Controls.OfType(Of TreeView)().Single()
-                                   Dim node = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Personal")
-                                   Dim home = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-                                   For Each part In folder.Substring(home.Length + 1).Split(Path.DirectorySeparatorChar)
-                                       node.Expand()
-                                       node = node.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = part)
-                                   Next
-                                   tree.SelectedNode = node
-                               End If
-                               dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = If(ok, "OK", "Cancel")).PerformClick()
-                           End Sub)
+            If ok Then
+                Dim tree = dialog.Controls.OfType(Of TreeView)().Single()
+                Dim node = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Personal")
+                Dim home = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+                For Each part In folder.Substring(home.Length + 1).Split(Path.DirectorySeparatorChar)
+                    node.Expand()
+                    node = node.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = part)
+                Next
+                tree.SelectedNode = node
+            End If
+            dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = If(ok, "OK", "Cancel")).PerformClick()
+        End Sub)
     End Sub
 
     'Real pointer input through the X server, while the program's messages go on.
