@@ -56,6 +56,14 @@ Friend Module Host
         Return form1
     End Function
 
+    'Form1 started on one 400 by 300 photo, whose window 更新 opens.
+    Friend Function OpenOnePhoto(ByRef form1 As Gahajiki.Form1) As Gahajiki.Form2
+        Photo(DefaultFolder(), "a.png", 400, 300)
+        form1 = StartForm1()
+        form1.更新ToolStripMenuItem.PerformClick()
+        Return PhotoWindows().Single()
+    End Function
+
     Friend Function PhotoWindows() As List(Of Gahajiki.Form2)
         Return Application.OpenForms.OfType(Of Gahajiki.Form2)().ToList()
     End Function

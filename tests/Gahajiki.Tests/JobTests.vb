@@ -143,10 +143,7 @@ Public Class JobTests
     <Fact>
     Public Sub PressingStopsAPhotoAndReleasingSlingsItAwayFromThePull()
         RunAsProgram(Sub()
-            Photo(DefaultFolder(), "a.png", 400, 300)
-            Dim form1 = StartForm1()
-            form1.更新ToolStripMenuItem.PerformClick()
-            Dim window = PhotoWindows().Single()
+            Dim window = OpenOnePhoto(Nothing)
             window.Location = New Point(500, 400)
             Pump(50)
             Dim grip = Middle(window)
@@ -176,10 +173,8 @@ Public Class JobTests
     <Fact>
     Public Sub PhotoMenuResizesAndCloses()
         RunAsProgram(Sub()
-            Photo(DefaultFolder(), "a.png", 400, 300)
-            Dim form1 = StartForm1()
-            form1.更新ToolStripMenuItem.PerformClick()
-            Dim window = PhotoWindows().Single()
+            Dim form1 As Gahajiki.Form1 = Nothing
+            Dim window = OpenOnePhoto(form1)
             Dim size = window.Size
             window.サイズアップToolStripMenuItem.PerformClick()
             Assert.Equal(New Size(CInt(size.Width * 1.2), CInt(size.Height * 1.2)), window.Size)
@@ -202,13 +197,11 @@ Public Class JobTests
     <Fact>
     Public Sub DoubleClickOpensTheViewerAndHidesThePhoto()
         RunAsProgram(Sub()
-            Photo(DefaultFolder(), "a.png", 400, 300)
-            Dim form1 = StartForm1()
+            Dim form1 As Gahajiki.Form1 = Nothing
+            Dim window = OpenOnePhoto(form1)
             'Mono takes two clicks as a double-click only where the photo has not moved
             'between them, so the lowest speed 0 lets friction bring it to rest.
             form1.SPmin = 0
-            form1.更新ToolStripMenuItem.PerformClick()
-            Dim window = PhotoWindows().Single()
             window.Location = New Point(500, 400)
             Pump(300)
             Dim grip = Middle(window)

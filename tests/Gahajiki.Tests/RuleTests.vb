@@ -60,10 +60,7 @@ Public Class RuleTests
     <Fact>
     Public Sub PhotoBouncesBackInsideEachScreenEdge()
         RunAsProgram(Sub()
-            Photo(DefaultFolder(), "a.png", 400, 300)
-            Dim form1 = StartForm1()
-            form1.更新ToolStripMenuItem.PerformClick()
-            Dim window = PhotoWindows().Single()
+            Dim window = OpenOnePhoto(Nothing)
             Dim screen = System.Windows.Forms.Screen.PrimaryScreen.Bounds
             For Each outside In {New Point(screen.Width, 300), New Point(300, screen.Height), New Point(-50, 300), New Point(300, -50)}
                 window.Location = outside
@@ -77,10 +74,8 @@ Public Class RuleTests
     <Fact>
     Public Sub FlickSlingsAwayFromThePullWithSpeedAdded()
         RunAsProgram(Sub()
-            Photo(DefaultFolder(), "a.png", 400, 300)
-            Dim form1 = StartForm1()
-            form1.更新ToolStripMenuItem.PerformClick()
-            Dim window = PhotoWindows().Single()
+            Dim form1 As Gahajiki.Form1 = Nothing
+            Dim window = OpenOnePhoto(form1)
             Dim screen = System.Windows.Forms.Screen.PrimaryScreen.Bounds
             Dim centre = New Point((screen.Width - window.Width) \ 2, (screen.Height - window.Height) \ 2)
             'With the lowest speed 0, friction brings the photo to rest, so all it moves is the flick's.
