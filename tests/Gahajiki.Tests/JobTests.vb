@@ -178,6 +178,7 @@ Public Class JobTests
             Dim size = window.Size
             window.サイズアップToolStripMenuItem.PerformClick()
             Assert.Equal(New Size(CInt(size.Width * 1.2), CInt(size.Height * 1.2)), window.Size)
+            'At rest, the screen just past the old size shows the photo redrawn at the new size.
             form1.SPmin = 0
             Pump(300)
             Using shown As New Bitmap(1, 1)
