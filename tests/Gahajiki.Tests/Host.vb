@@ -106,6 +106,18 @@ Friend Module Host
         End Sub)
     End Sub
 
+    'Opens 設定, fills Form6's boxes (friction, photos per page, lowest speed) and presses OK or Cancel.
+    Friend Sub AnswerSettings(form1 As Gahajiki.Form1, friction As String, perPage As String, lowest As String, ok As Boolean)
+        WhenShown(Of Gahajiki.Form6)(Sub(dialog)
+            dialog.TextBox1.Text = friction
+            dialog.TextBox2.Text = perPage
+            dialog.TextBox3.Text = lowest
+            Dim button = If(ok, dialog.AcceptButton, dialog.CancelButton)
+            button.PerformClick()
+        End Sub)
+        form1.設定ToolStripMenuItem.PerformClick()
+    End Sub
+
     'Real pointer input through the X server, while the program's messages go on.
     Friend Sub Xdotool(arguments As String)
         Using tool = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False})

@@ -95,13 +95,7 @@ Public Class JobTests
     Public Sub SettingsApplyFrictionPhotosPerPageAndLowestSpeed()
         RunAsProgram(Sub()
             Dim form1 = StartForm1()
-            WhenShown(Of Gahajiki.Form6)(Sub(dialog)
-                dialog.TextBox1.Text = "0.25"
-                dialog.TextBox2.Text = "3"
-                dialog.TextBox3.Text = "5"
-                dialog.AcceptButton.PerformClick()
-            End Sub)
-            form1.設定ToolStripMenuItem.PerformClick()
+            AnswerSettings(form1, "0.25", "3", "5", ok:=True)
             Assert.Equal(0.25, CDbl(form1.masatu))
             Assert.Equal(2, CInt(form1.Maxbox))
             Assert.Equal(5.0, form1.SPmin)

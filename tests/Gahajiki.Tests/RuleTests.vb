@@ -5,19 +5,10 @@ Public Class RuleTests
     Public Sub SettingsFallBackOnEmptyBoxesAndCancelChangesNothing()
         RunAsProgram(Sub()
             Dim form1 = StartForm1()
-            Dim answer = Sub(friction As String, perPage As String, lowest As String, button As Func(Of Gahajiki.Form6, IButtonControl))
-                WhenShown(Of Gahajiki.Form6)(Sub(dialog)
-                    dialog.TextBox1.Text = friction
-                    dialog.TextBox2.Text = perPage
-                    dialog.TextBox3.Text = lowest
-                    button(dialog).PerformClick()
-                End Sub)
-                form1.設定ToolStripMenuItem.PerformClick()
-            End Sub
-            answer("1", "7", "9", Function(d) d.AcceptButton)
-            answer("3", "3", "3", Function(d) d.CancelButton)
+            AnswerSettings(form1, "1", "7", "9", ok:=True)
+            AnswerSettings(form1, "3", "3", "3", ok:=False)
             Assert.Equal({1.0, 6.0, 9.0}, {CDbl(form1.masatu), CDbl(form1.Maxbox), form1.SPmin})
-            answer("", "", "", Function(d) d.AcceptButton)
+            AnswerSettings(form1, "", "", "", ok:=True)
             Assert.Equal({0.5, 3.0, 2.0}, {CDbl(form1.masatu), CDbl(form1.Maxbox), form1.SPmin})
         End Sub)
     End Sub
