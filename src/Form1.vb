@@ -57,6 +57,13 @@ Public Class Form1
         Form2.PhotoNumber = 0
         Array.Clear(Photofile, 0, Photofile.Length)
         FileSearch()
+
+        ' The page already open is closed before the new one opens.
+        If form IsNot Nothing Then
+            For Each photo In form
+                If photo IsNot Nothing Then photo.Dispose()
+            Next
+        End If
         ' ReDim takes the upper bound, so Maxbox 4 makes five slots.
         ReDim form(Maxbox)
         Dim i As Integer, cnt = 0
@@ -100,6 +107,11 @@ Public Class Form1
             Exit Sub
         End If
 
+        If form IsNot Nothing Then
+            For Each photo In form
+                If photo IsNot Nothing Then photo.Dispose()
+            Next
+        End If
         ReDim form(Maxbox)
         Dim i As Integer, cnt = 0
         For i = 0 To form.Length - 1

@@ -35,6 +35,8 @@ Public Class JobTests
             Next
             Dim form1 = StartForm1()
             form1.Maxbox = 6
+            'Again: the first page is closed before it opens anew.
+            form1.更新ToolStripMenuItem.PerformClick()
             form1.更新ToolStripMenuItem.PerformClick()
             Dim windows = PhotoWindows()
             Dim screen = System.Windows.Forms.Screen.PrimaryScreen.Bounds
@@ -59,7 +61,7 @@ Public Class JobTests
             ChooseFolder(Nothing, ok:=False)
             form1.フォルダ指定ToolStripMenuItem.PerformClick()
             Assert.All(form1.Photofile, Sub(f) Assert.StartsWith(chosen, f))
-            Assert.Equal(4, PhotoWindows().Count)
+            Assert.Equal(2, PhotoWindows().Count)
         End Sub)
     End Sub
 
