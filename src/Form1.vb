@@ -55,8 +55,14 @@ Public Class Form1
 
     Private Sub 更新ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 更新ToolStripMenuItem.Click '写真の更新
         Form2.PhotoNumber = 0
-        Array.Clear(Photofile, 0, Photofile.Length)
+        If Photofile IsNot Nothing Then
+            Array.Clear(Photofile, 0, Photofile.Length)
+        End If
         FileSearch()
+
+        If Photofile Is Nothing Then
+            Exit Sub
+        End If
 
         ' The page already open is closed before the new one opens.
         If form IsNot Nothing Then
@@ -216,9 +222,9 @@ Public Class Form1
     End Sub
 
     Private Sub ContextMenuStrip1_Opened(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContextMenuStrip1.Opened
-        ' The form array stays Nothing until a search with images has filled a page, so paging is
-        ' off until then.
-        If form Is Nothing Then
+        ' The form array stays Nothing until a search with images has filled a page, and a search
+        ' that finds none leaves Photofile Nothing, so paging is off in both cases.
+        If form Is Nothing OrElse Photofile Is Nothing Then
             次のページToolStripMenuItem.Enabled = False
             前のページToolStripMenuItem.Enabled = False
         Else

@@ -34,15 +34,17 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub ChoosingAFolderWithoutPhotosOpensNothing()
+    Public Sub AFolderWithoutPhotosOpensNothingAndTurnsPagingOff()
         RunAsProgram(Sub()
             Dim empty = Path.Combine(Work, "empty")
             Directory.CreateDirectory(empty)
             File.WriteAllText(Path.Combine(empty, "note.txt"), "")
-            Dim form1 = StartForm1()
+            Dim form1 As Gahajiki.Form1 = Nothing
+            Dim window = OpenOnePhoto(form1)
             ChooseFolder(empty, ok:=True)
             form1.フォルダ指定ToolStripMenuItem.PerformClick()
-            Assert.Empty(PhotoWindows())
+            Assert.Same(window, PhotoWindows().Single())
+            form1.更新ToolStripMenuItem.PerformClick()
             form1.ContextMenuStrip1.Show(0, 0)
             Assert.False(form1.次のページToolStripMenuItem.Enabled)
         End Sub)
