@@ -183,6 +183,7 @@ Public Class Form1
             Maxbox = Tempform6.TextBox2.Text - 1
             SPmin = Tempform6.TextBox3.Text
         End If
+        Tempform6.Dispose()
     End Sub
 
     Private Sub 前のページToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 前のページToolStripMenuItem.Click

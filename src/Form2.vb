@@ -75,9 +75,9 @@ Public Class Form2
 
         Filep = Form1.Photofile(Form2.PhotoNumber)
 
-        Dim aspx As Integer = Image.FromFile(Form1.Photofile(Form2.PhotoNumber)).Width
+        Dim aspx As Integer = _bmp.Width
 
-        Dim aspy As Integer = Image.FromFile(Form1.Photofile(Form2.PhotoNumber)).Height
+        Dim aspy As Integer = _bmp.Height
 
         ' The index stops at the last photo, so extra windows repeat it.
         If Form2.PhotoNumber < Form1.Photofile.Length - 1 Then
@@ -331,6 +331,11 @@ Public Class Form2
 
     End Sub
 
+    Private Sub Form2_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        _bmp?.Dispose()
+        small?.Dispose()
+    End Sub
+
     Private Sub 閉じるToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 閉じるToolStripMenuItem.Click
         Me.Dispose()
     End Sub
@@ -353,6 +358,7 @@ Public Class Form2
         Xmsize = Me.Width
         Ymsize = Me.Height
 
+        small.Dispose()
         small = New Bitmap(_bmp, Me.Width, Me.Height)
 
     End Sub
@@ -367,6 +373,7 @@ Public Class Form2
         Xmsize = Me.Width
         Ymsize = Me.Height
 
+        small.Dispose()
         small = New Bitmap(_bmp, Me.Width, Me.Height)
 
     End Sub
