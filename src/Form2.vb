@@ -251,8 +251,9 @@ Public Class Form2
             ' Placed one pixel inside so the check does not fire again next tick.
             Me.Left = (Screen.PrimaryScreen.Bounds.Width - Me.Width) - 1
 
-            ' angle2 is this tick's angle before any bounce, folded into 0 to 90; each edge
-            ' mirrors from it, which needs angle to stay within 0 to 360.
+            ' angle2 is the current angle folded into 0 to 90, taken anew at each edge so that a
+            ' second edge in the same tick mirrors the bounced angle; this needs angle to stay
+            ' within 0 to 360.
             While angle2 > 90
                 angle2 -= 90
             End While
@@ -272,6 +273,8 @@ Public Class Form2
         If Me.Top > (Screen.PrimaryScreen.Bounds.Height - Me.Height) Then
 
             Me.Top = (Screen.PrimaryScreen.Bounds.Height - Me.Height) - 1
+
+            angle2 = angle
 
             While angle2 > 90
                 angle2 -= 90
@@ -293,6 +296,8 @@ Public Class Form2
 
             Me.Left = 1
 
+            angle2 = angle
+
             While angle2 > 90
                 angle2 -= 90
             End While
@@ -312,6 +317,8 @@ Public Class Form2
         If Me.Top < -2 Then
 
             Me.Top = 1
+
+            angle2 = angle
 
             While angle2 > 90
                 angle2 -= 90
