@@ -118,13 +118,15 @@ Friend Module Host
         form1.設定ToolStripMenuItem.PerformClick()
     End Sub
 
-    'Real pointer input through the X server, while the program's messages go on.
+    'Real pointer input through the X server, while the program's messages go on. The events reach
+    'the program after xdotool ends, so it pumps a little longer before the test looks.
     Friend Sub Xdotool(arguments As String)
         Using tool = Process.Start(New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False})
             Do Until tool.HasExited
                 Pump(10)
             Loop
         End Using
+        Pump(50)
     End Sub
 
     Friend Function Middle(window As Form) As Point
