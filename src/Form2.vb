@@ -50,12 +50,12 @@ Public Class Form2
 
         InitializeComponent()
 
-        AddHandler Me.MouseDown, AddressOf Form1_MouseDown
-        AddHandler Picture.MouseDown, AddressOf Form1_MouseDown
+        AddHandler Me.MouseDown, AddressOf Form2_MouseDown
+        AddHandler Picture.MouseDown, AddressOf Form2_MouseDown
 
     End Sub
 
-    Private Sub PictureBox1_Paint(sender As Object, e As PaintEventArgs) Handles Picture.Paint
+    Private Sub Picture_Paint(sender As Object, e As PaintEventArgs) Handles Picture.Paint
 
         e.Graphics.DrawImage(small, 0, 0)
 
@@ -110,7 +110,7 @@ Public Class Form2
 
     End Sub
 
-    Private Sub Form2_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.DoubleClick, Picture.DoubleClick
+    Private Sub Form2_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick, Picture.DoubleClick
         Dim viewer As New Form4()
         viewer.load_pass = Filep
         viewer.Show()
@@ -120,7 +120,7 @@ Public Class Form2
     End Sub
 
     'お手玉関連
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Form2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             mousePoint2 = System.Windows.Forms.Cursor.Position
