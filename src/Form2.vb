@@ -155,8 +155,6 @@ Public Class Form2
 
             Dim A As Double  '卒論 角度計算
 
-            Dim RA As Double
-
 
             'rightーlift
             'top-bot
@@ -169,33 +167,25 @@ Public Class Form2
                 ' timer then moves it left and up.
                 A = Math.Atan2(System.Windows.Forms.Cursor.Position.Y - mousePoint2.Y, System.Windows.Forms.Cursor.Position.X - mousePoint2.X)
 
-                RA = 180 + A * 180 / Math.PI
-
-                angle = RA
+                angle = 180 + A * 180 / Math.PI
 
             ElseIf System.Windows.Forms.Cursor.Position.X > mousePoint2.X And System.Windows.Forms.Cursor.Position.Y <= mousePoint2.Y Then
 
                 A = Math.Atan2(mousePoint2.Y - System.Windows.Forms.Cursor.Position.Y, System.Windows.Forms.Cursor.Position.X - mousePoint2.X)
 
-                RA = 180 - A * 180 / Math.PI
-
-                angle = RA
+                angle = 180 - A * 180 / Math.PI
 
             ElseIf System.Windows.Forms.Cursor.Position.X <= mousePoint2.X And System.Windows.Forms.Cursor.Position.Y > mousePoint2.Y Then
 
                 A = Math.Atan2(System.Windows.Forms.Cursor.Position.Y - mousePoint2.Y, mousePoint2.X - System.Windows.Forms.Cursor.Position.X)
 
-                RA = 360 - A * 180 / Math.PI
-
-                angle = RA
+                angle = 360 - A * 180 / Math.PI
 
             ElseIf System.Windows.Forms.Cursor.Position.X <= mousePoint2.X And System.Windows.Forms.Cursor.Position.Y <= mousePoint2.Y Then
 
                 A = Math.Atan2(mousePoint2.Y - System.Windows.Forms.Cursor.Position.Y, mousePoint2.X - System.Windows.Forms.Cursor.Position.X)
 
-                RA = A * 180 / Math.PI
-
-                angle = RA
+                angle = A * 180 / Math.PI
 
             End If
 
